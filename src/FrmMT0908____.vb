@@ -167,7 +167,7 @@ Public Class FrmMT0908_問合せ
     End Sub
 
     Private Sub dgvMT0908_CellContentClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvMT0908.CellContentClick
-        If e.ColumnIndex = C_F実行 Then
+        If e.ColumnIndex = 詳細.Index Then
             Call sub詳細表示処理()
         End If
     End Sub

@@ -406,7 +406,7 @@ Public Class mFrmMT0908
             .CntHP.mcntHP_Init()
 
             .CntHP.mcntHP_NAME(0) = gHeaderTitle
-            .CntHP.mcntHP_NAME(1) = gstrName
+            .CntHP.mcntHP_NAME(1) = gstrIni名称
             .CntHP.mcntHP_NAME(2) = gstrVER
 
             .CntHP.mcntHP_NAME(3) = "店舗番号:"
@@ -515,7 +515,9 @@ Public Class mFrmMT0908
 
         End With
 
-        ' This is reached when the range dialog closes and ends this form.
+        ' This is reached when the range dialog closes and ends this form. A disabled form is not
+        ' closed under Mono, so it is enabled first.
+        Me.Enabled = True
         Me.Close()
 
     End Sub
@@ -1614,7 +1616,7 @@ Public Class mFrmMT0908
         '   備考：
         '------------------------------------------------------------------------------------------------------
 
-        If mbln終了 = False Then
+        If mbln終了 = True Then
 
         Else
 
