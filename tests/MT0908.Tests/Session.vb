@@ -51,12 +51,10 @@ Friend Class Session
     Private Sub Main()
         Fresh()
         AddHandler Application.ThreadException, AddressOf OnError
-        Dim tmr As New System.Windows.Forms.Timer With {.Interval = 50}
-        AddHandler tmr.Tick, AddressOf Tick
         mDeadline = Now.AddSeconds(30)
-        tmr.Start()
+        StartTimer()
         Application.Run(New mFrmMT0908)
-        tmr.Stop()
+        mTimer.Stop()
         RemoveHandler Application.ThreadException, AddressOf OnError
     End Sub
 
@@ -76,13 +74,26 @@ Friend Class Session
         Next
     End Sub
 
+    ''' <summary>
+    ''' Mono does not tick a timer again while its handler runs, so a step that opens a modal screen
+    ''' hands the next steps to a new timer.
+    ''' </summary>
+    Private mTimer As System.Windows.Forms.Timer
+
+    Private Sub StartTimer()
+        mTimer = New System.Windows.Forms.Timer With {.Interval = 50}
+        AddHandler mTimer.Tick, AddressOf Tick
+        mTimer.Start()
+    End Sub
+
     Private Sub OnError(ByVal sender As Object, ByVal e As ThreadExceptionEventArgs)
         If mError Is Nothing Then mError = e.Exception
     End Sub
 
     Private Sub Tick(ByVal sender As Object, ByVal e As EventArgs)
         If mError Is Nothing AndAlso Now > mDeadline Then
-            mError = New TimeoutException(If(mIndex < mSteps.Count, "the screen for the next step never came", "the program did not end"))
+            mError = New TimeoutException(If(mIndex < mSteps.Count, "the screen for the next step never came", "the program did not end") &
+                                          ", open: " & String.Join(",", Application.OpenForms.Cast(Of Form).Select(Function(x) x.GetType().Name)))
         End If
         If mError IsNot Nothing Then
             For i As Integer = Application.OpenForms.Count - 1 To 0 Step -1
@@ -95,6 +106,8 @@ Friend Class Session
         If Not s.Key.Invoke() Then Return
         mIndex += 1
         mDeadline = Now.AddSeconds(30)
+        mTimer.Stop()
+        StartTimer()
         Try
             s.Value.Invoke()
         Catch ex As Exception
@@ -142,6 +155,16 @@ Friend Class Session
     ''' <summary>A key pressed on a screen: the form sees it first (KeyPreview), as Windows gives it.</summary>
     Public Shared Sub Press(ByVal frm As Form, ByVal key As Keys)
         GetType(Control).GetMethod("OnKeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, New Object() {New KeyEventArgs(key)})
+    End Sub
+
+    ''' <summary>Conditions for customer 9001's October 2026 typed on the condition screen, then F12.</summary>
+    Public Shared Sub Query(ByVal f As Frmプリント範囲.mFrmプリント範囲, ByVal strCustomer As String)
+        f.txt年月From.Text = "2026/10"
+        f.txt日付From.Text = "2026/10/01"
+        f.txt日付To.Text = "2026/10/31"
+        f.txt得意先From.Focus()
+        f.txt得意先From.Text = strCustomer
+        Press(f, Keys.F12)
     End Sub
 
     ''' <summary>Runs SQL on the program's database through its own connection class.</summary>
