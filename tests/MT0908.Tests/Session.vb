@@ -153,8 +153,13 @@ Friend Class Session
     End Function
 
     ''' <summary>A key pressed on a screen: the form sees it first (KeyPreview), as Windows gives it.</summary>
-    Public Shared Sub Press(ByVal frm As Form, ByVal key As Keys)
-        GetType(Control).GetMethod("OnKeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, New Object() {New KeyEventArgs(key)})
+    Public Shared Sub Press(ByVal ctl As Control, ByVal key As Keys)
+        Fire(ctl, "OnKeyDown", New KeyEventArgs(key))
+    End Sub
+
+    ''' <summary>Raises a control's event as the user's action would, through its On… method.</summary>
+    Public Shared Sub Fire(ByVal ctl As Control, ByVal strMethod As String, ByVal e As EventArgs)
+        ctl.GetType().GetMethod(strMethod, BindingFlags.Instance Or BindingFlags.NonPublic, Nothing, New Type() {e.GetType()}, Nothing).Invoke(ctl, New Object() {e})
     End Sub
 
     ''' <summary>Conditions for customer 9001's October 2026 typed on the condition screen, then F12.</summary>
