@@ -119,4 +119,53 @@ Public Class ConditionTests
         Assert.Equal({"1|本店|False|False", "1|本店|False|False"}, lstState)
     End Sub
 
+    <Fact>
+    Public Sub ShiftF1_ChangesTheStaff_AndF1_WritesTheSettingsBack()
+        Dim lstState As New List(Of String)
+        Dim s As New Session
+        s.On(Of mFrmプリント範囲)(Sub(f) Session.Press(f, Keys.F1 Or Keys.Shift))
+        s.Reply("77")
+        s.On(Of mFrmプリント範囲)(Sub(f)
+                                  lstState.Add(f.CntFP.mcntFPstrMsg)
+                                  Session.Press(f, Keys.F1 Or Keys.Shift)
+                              End Sub)
+        s.Reply("2")
+        s.On(Of mFrmプリント範囲)(Sub(f)
+                                  lstState.Add(f.CntHP.mcntHP_NAME(8))
+                                  Session.Press(f, Keys.F1)
+                              End Sub)
+        s.Run()
+        Assert.Equal({"担当者 77 は登録されていません。", "00002"}, lstState)
+        Dim strIni As String = IO.File.ReadAllText(Session.Ini("共通初期設定.xml"), Text.Encoding.GetEncoding("Shift_JIS"))
+        Assert.Contains("<Xml担当者>00002</Xml担当者>", strIni)
+        Assert.Contains("<Xml担当Level>9</Xml担当Level>", strIni)
+        Assert.Contains("<XmlCSV_WRITE_PATHLast>CSV</XmlCSV_WRITE_PATHLast>", strIni)
+        Assert.Equal(ConnectionState.Closed, mcnnMate.State)
+    End Sub
+
+    <Fact>
+    Public Sub ShiftF5_OpensTheSettingsOnlyWithTheSupervisorPassword()
+        Dim blnOpen As Boolean
+        Dim s As New Session
+        s.On(Of mFrmプリント範囲)(Sub(f) Session.Press(f, Keys.F5 Or Keys.Shift))
+        s.On(Of cls共通.mFrmPassWord)(Sub(f)
+                                         f.txtPassWord.Text = "99"
+                                         f.btnOK.PerformClick()
+                                     End Sub)
+        s.Answer()
+        s.On(Of mFrmプリント範囲)(Sub(f) Session.Press(f, Keys.F5 Or Keys.Shift))
+        s.On(Of cls共通.mFrmPassWord)(Sub(f)
+                                         f.txtPassWord.Text = "1234"
+                                         f.btnOK.PerformClick()
+                                     End Sub)
+        s.On(Of FrmMT0908_設定)(Sub(f)
+                                  blnOpen = True
+                                  Session.Press(f, Keys.F1)
+                              End Sub)
+        s.On(Of mFrmプリント範囲)(Sub(f) Session.Press(f, Keys.F1))
+        s.Run()
+        Assert.Equal({"パスワードが違います。処理を終了します。"}, s.Messages)
+        Assert.True(blnOpen)
+    End Sub
+
 End Class

@@ -40,6 +40,16 @@ Friend Class Session
                      End Sub)
     End Function
 
+    ''' <summary>Waits for an InputBox, types the reply and presses OK.</summary>
+    Public Function Reply(ByVal strText As String) As Session
+        Return Step_(Function() Open(Of Form)() IsNot Nothing AndAlso Open(Of Form)().GetType() Is GetType(Form),
+                     Sub()
+                         Dim f As Form = Open(Of Form)()
+                         f.Controls.OfType(Of TextBox)().First().Text = strText
+                         f.Controls.OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick()
+                     End Sub)
+    End Function
+
     Public Sub Run()
         Dim t As New Thread(AddressOf Main)
         t.SetApartmentState(ApartmentState.STA)
@@ -120,8 +130,10 @@ Friend Class Session
         Return IO.Path.Combine(Application.StartupPath, "INI", name)
     End Function
 
+    ''' <summary>The visible form of type T, the latest opened first; none while a message box is up.</summary>
     Public Shared Function Open(Of T As Form)() As T
-        For Each f As Form In Application.OpenForms
+        For i As Integer = Application.OpenForms.Count - 1 To 0 Step -1
+            Dim f As Form = Application.OpenForms(i)
             If TypeOf f Is T AndAlso f.Visible AndAlso MessageForm() Is Nothing Then Return DirectCast(f, T)
         Next
         Return Nothing
