@@ -1877,7 +1877,8 @@ Public Class mFrmMT0908
         Dim data As IDataObject = Clipboard.GetDataObject()
 
         ' With no bitmap on the clipboard nothing is saved, and any earlier ScreenImage.bmp stays.
-        If data.GetDataPresent(DataFormats.Bitmap) Then
+        ' Under Mono an empty clipboard gives Nothing.
+        If data IsNot Nothing AndAlso data.GetDataPresent(DataFormats.Bitmap) Then
 
             'クリップボードにセットされているビットマップを取得
             Dim bp As Bitmap = CType(data.GetData(DataFormats.Bitmap), Bitmap)

@@ -55,7 +55,7 @@ Friend Class Session
         t.SetApartmentState(ApartmentState.STA)
         t.Start()
         If Not t.Join(120000) Then Throw New TimeoutException("the program did not end")
-        If mError IsNot Nothing Then Throw New Exception("step " & mIndex & ": " & mError.Message, mError)
+        If mError IsNot Nothing Then Throw New Exception("step " & mIndex & ": " & mError.GetBaseException().ToString(), mError)
     End Sub
 
     Private Sub Main()
@@ -130,11 +130,11 @@ Friend Class Session
         Return IO.Path.Combine(Application.StartupPath, "INI", name)
     End Function
 
-    ''' <summary>The visible form of type T, the latest opened first; none while a message box is up.</summary>
+    ''' <summary>The screen in front (the latest visible form) when it is a T; none while a message box is up.</summary>
     Public Shared Function Open(Of T As Form)() As T
         For i As Integer = Application.OpenForms.Count - 1 To 0 Step -1
             Dim f As Form = Application.OpenForms(i)
-            If TypeOf f Is T AndAlso f.Visible AndAlso MessageForm() Is Nothing Then Return DirectCast(f, T)
+            If f.Visible Then Return If(TypeOf f Is T AndAlso MessageForm() Is Nothing, DirectCast(f, T), Nothing)
         Next
         Return Nothing
     End Function
