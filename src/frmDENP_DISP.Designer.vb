@@ -110,7 +110,7 @@ Namespace frmDENP_DISP
             '
             Me.dgvMeisai.AllowUserToAddRows = False
             Me.dgvMeisai.AllowUserToDeleteRows = False
-            Me.dgvMeisai.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.AllCells
+            Me.dgvMeisai.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.Fill
             Me.dgvMeisai.Font = New System.Drawing.Font("MS UI Gothic", 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
             Me.dgvMeisai.Location = New System.Drawing.Point(16, 72)
             Me.dgvMeisai.MultiSelect = False
