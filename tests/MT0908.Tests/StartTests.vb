@@ -13,6 +13,7 @@ Public Class StartTests
                                   strText = f.Text
                                   strTitle = String.Join("|", f.CntHP.mcntHP_NAME(0), f.CntHP.mcntHP_NAME(1), f.CntHP.mcntHP_NAME(4), f.CntHP.mcntHP_NAME(6), f.CntHP.mcntHP_NAME(8))
                                   strKeys = f.CntFP.mcntFPstrB_NAME(1) & f.CntFP.mcntFPstrB_NAME(3) & f.CntFP.mcntFPstrB_NAME(12)
+                                  Session.Press(f, Keys.F5)           ' 表示 is off on this screen: nothing opens
                                   Session.Press(f, Keys.F1)
                               End Sub)
         s.Run()
