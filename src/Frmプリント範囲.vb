@@ -383,7 +383,7 @@ Namespace Frmプリント範囲
         End Sub
 
         ''' <summary>
-        ''' 項目を離れる時のチェック。入力値を確かめて名称を表示し、全項目が正しければ
+        ''' 項目を離れる時のチェック。入力値を確かめて名称を表示し、
         ''' Frmプリント範囲_TxtIn を発生させる。処理側が mblnChk_Cancel を立てたら False（カーソルを留める）。
         ''' </summary>
         Private Function fncTxt_Leave(ByVal txt As NnsTextBox.NnsTextBox) As Boolean
@@ -396,10 +396,8 @@ Namespace Frmプリント範囲
             subERR_Chk()
             sub名称表示(txt)
 
-            If mblnERR_On Then Return True
-
             '//誤りが直ったらエラーメッセージを消す
-            If blnERR Then
+            If blnERR And Not mblnERR_On Then
                 CntFP.mcntFPstrMsg = ""
                 CntFP.cntsubFP_Disp(C_Disp_Msg)
             End If

@@ -14,7 +14,7 @@ Namespace clsKMF
         Public mobjcommDB As clsCommDB.mclsCommDB
 
         Public mintKaisya As Integer                '//会社
-        Public mlngCd As Long                       '//入力得意先コード
+        Public mlngCd As Long                       '//得意先（マスタCD）
 
         Public Structure 顧客Data
             Dim mintKAISYA As Integer
@@ -39,8 +39,8 @@ Namespace clsKMF
         End Sub
 
         Public Function fncKmf_Check2() As Boolean
-            '//入力得意先コードの存在チェック
-            Return fncSQL_Select(mcnnMate, "SELECT cd FROM kmf WHERE kaisya = @p0 AND ccd = @p1", mintKaisya, mlngCd).Rows.Count > 0
+            '//得意先（マスタCD）の存在チェック
+            Return fncSQL_Select(mcnnMate, "SELECT cd FROM kmf WHERE kaisya = @p0 AND cd = @p1", mintKaisya, mlngCd).Rows.Count > 0
         End Function
 
         Public Function fncGetByCCD(ByVal lngCCD As Long) As Boolean

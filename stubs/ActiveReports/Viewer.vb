@@ -36,7 +36,7 @@ Namespace DataDynamics.ActiveReports.Viewer
             Toolbar = New Global.DataDynamics.ActiveReports.Toolbar.Toolbar(tlsTools)
             AddHandler Toolbar.ToolClicked, AddressOf subTool_Click
 
-            '----- 既定のボタン（2 番目の印刷と 4 番目のコピーは呼出し側が消して自前のボタンにする）
+            '----- 既定のボタン（呼出し側が RemoveAt(4) でコピー、RemoveAt(2) で印刷を消し、自前の印刷・終了ボタンを足す）
             For Each objTool As Button In {pfcTool("目次", TOOL_目次), pfcTool("", 0), pfcTool("印刷", TOOL_印刷), pfcTool("", 0), _
                                            pfcTool("コピー", TOOL_コピー), pfcTool("縮小", TOOL_縮小), pfcTool("拡大", TOOL_拡大), _
                                            pfcTool("", 0), pfcTool("前頁", TOOL_前頁), pfcTool("次頁", TOOL_次頁)}

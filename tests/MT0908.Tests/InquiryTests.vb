@@ -8,6 +8,7 @@ Public Class InquiryTests
 
     <Fact>
     Public Sub F12_ShowsTheSlipsWithRunningBalanceAndTotals()
+        Dim intLog As Integer = Session.Log().Length
         Dim lstRows As New List(Of String)
         Dim strTotals As String = "", strCustomer As String = ""
         Dim s As New Session
@@ -25,8 +26,7 @@ Public Class InquiryTests
         Assert.Equal({"20261005|掛売上|5000|0|0|25000|詳細", "20261012|掛返品|0|-1200|0|23800|詳細", "20261020|振込入金|0|0|8000|15800|"}, lstRows)
         Assert.Equal("20,000|5,000|-1,200|8,000|15,800", strTotals)
         Assert.Equal("9001|テスト一商店|100-9001|東京都港区9-1|九ビル|20|False", strCustomer)
-        Dim strLog As String = IO.File.ReadAllText(IO.Path.Combine("LOG", "MT0908_" & Format(Now, "yyyyMMdd") & ".log"), Text.Encoding.GetEncoding("Shift_JIS"))
-        Assert.Contains("売掛問合せ表示を表示しました。,得意先 : 9001,担当者 : 1", strLog)
+        Assert.Contains("売掛問合せ表示を表示しました。,得意先 : 9001,担当者 : 1", Session.Log().Substring(intLog))
     End Sub
 
     <Fact>

@@ -22,10 +22,6 @@ Public Class ReportTests
         End Using
     End Sub
 
-    Private Shared Function Logged() As String
-        Return File.ReadAllText(Path.Combine("LOG", "MT0908_" & Format(Now, "yyyyMMdd") & ".log"), Text.Encoding.GetEncoding("Shift_JIS"))
-    End Function
-
     ''' <summary>Waits until the printer stand-in has written one more PDF than before.</summary>
     Private Function PrintedAfter(ByVal intBefore As Integer) As Boolean
         Dim dtmEnd As DateTime = Now.AddSeconds(20)
@@ -39,6 +35,7 @@ Public Class ReportTests
     Public Sub F5_PreviewsTheScreenAsOnePage_AndItsF9PrintsThroughTheDialog()
         Dim intPages As Integer
         Dim intBefore As Integer = Directory.GetFiles(mstrPrinted, "*.pdf").Length
+        Dim intLog As Integer = Session.Log().Length
         Dim s As New Session
         s.On(Of mFrmプリント範囲)(Sub(f) Session.Query(f, "9001"))
         s.On(Of FrmMT0908_問合せ)(Sub(f)
@@ -57,7 +54,7 @@ Public Class ReportTests
         s.Run()
         Assert.Equal(1, intPages)
         Assert.True(PrintedAfter(intBefore))
-        Assert.Matches("売掛問合せ表示プレビュー ,文書管理連番 :\d{8},担当者 : 1", Logged())
+        Assert.Matches("売掛問合せ表示プレビュー ,文書管理連番 :\d{8},担当者 : 1", Session.Log().Substring(intLog))
     End Sub
 
     <Fact>
@@ -72,6 +69,7 @@ Public Class ReportTests
         File.WriteAllText(strDef, File.ReadAllText(strDef, sjis).Replace("<Xmlプリンター />", "<Xmlプリンター>PDF</Xmlプリンター>"), sjis)
         Dim strMsg As String = "", strPrinter As String = ""
         Dim intBefore As Integer = Directory.GetFiles(mstrPrinted, "*.pdf").Length
+        Dim intLog As Integer = Session.Log().Length
         Try
             Dim s As New Session
             s.On(Of mFrmプリント範囲)(Sub(f)
@@ -92,7 +90,7 @@ Public Class ReportTests
         Assert.Equal("PDF", strPrinter)
         Assert.Equal("印字しました。", strMsg)
         Assert.True(PrintedAfter(intBefore))
-        Assert.Matches("売掛問合せ表示即印字 ,文書管理連番 :\d{8},担当者 : 1", Logged())
+        Assert.Matches("売掛問合せ表示即印字 ,文書管理連番 :\d{8},担当者 : 1", Session.Log().Substring(intLog))
     End Sub
 
     <Fact>
@@ -100,6 +98,7 @@ Public Class ReportTests
         Dim strPdf As String = Path.Combine(Path.GetTempPath(), "MT0908_test.PDF")
         File.Delete(strPdf)
         Dim lstSeen As New List(Of String)
+        Dim intLog As Integer = Session.Log().Length
         Dim s As New Session
         s.On(Of mFrmプリント範囲)(Sub(f) Session.Query(f, "9001"))
         For Each strName As String In {strPdf, "", Path.Combine(Path.GetTempPath(), "MT0908_test.txt")}
@@ -129,7 +128,7 @@ Public Class ReportTests
         Dim strText As String = File.ReadAllText(strPdf, Text.Encoding.ASCII)
         Assert.StartsWith("%PDF", strText)
         Assert.Single(Text.RegularExpressions.Regex.Matches(strText, "/Type\s*/Page\b(?!s)"))
-        Assert.Matches("売掛問合せ表示ＰＤＦ ,文書管理連番 :\d{8},担当者 : 1", Logged())
+        Assert.Matches("売掛問合せ表示ＰＤＦ ,文書管理連番 :\d{8},担当者 : 1", Session.Log().Substring(intLog))
     End Sub
 
 End Class

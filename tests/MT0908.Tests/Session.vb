@@ -184,6 +184,12 @@ Friend Class Session
         Press(f, Keys.F12)
     End Sub
 
+    ''' <summary>Today's log of the program (in the working folder), "" before its first line.</summary>
+    Public Shared Function Log() As String
+        Dim strFile As String = IO.Path.Combine("LOG", "MT0908_" & Format(Now, "yyyyMMdd") & ".log")
+        Return If(IO.File.Exists(strFile), IO.File.ReadAllText(strFile, Text.Encoding.GetEncoding("Shift_JIS")), "")
+    End Function
+
     ''' <summary>Runs SQL on the program's database through its own connection class.</summary>
     Public Shared Sub Sql(ByVal text As String)
         Using cnn As New OracleClient.OracleConnection
