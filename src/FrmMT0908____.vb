@@ -233,6 +233,7 @@ Public Class FrmMT0908_問合せ
                 ' The detail form is modal, and this screen waits here until it is closed.
                 .ShowDialog()
             End With
+            objDENP_DISP.Dispose()
             objDENP_DISP = Nothing
 
         End If

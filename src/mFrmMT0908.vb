@@ -2245,11 +2245,17 @@ Public Class mFrmMT0908
         ' fetched next continue from that value.
         sub前残高取得()
 
-        mdecRec_Cnt = 1
-
         gdtbMain.Clear()
 
-        sub伝票明細取得()
+        ' A failed opening balance leaves mdecRec_Cnt at 0. The slips are then not fetched, and the
+        ' error is reported below.
+        If mdecRec_Cnt <> 0 Then
+
+            mdecRec_Cnt = 1
+
+            sub伝票明細取得()
+
+        End If
 
         DView = gdtbMain.DefaultView
 

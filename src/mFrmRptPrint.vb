@@ -49,46 +49,48 @@ Public Class mFrmRptPrint
                             & gobjCommDB.gstrUSER_ID + "\ScreenImage.bmp", FileMode.Open, FileAccess.Read)
                 End If
 
-                rpt.Picture.Image = System.Drawing.Image.FromStream(fstr)
-                mblnPrifn_flg = False
-                Viewer1.Document = rpt.Document
+                Try
+                    rpt.Picture.Image = System.Drawing.Image.FromStream(fstr)
+                    mblnPrifn_flg = False
+                    Viewer1.Document = rpt.Document
 
-                'プリンター名が無くてもログイン時のプリンター名で印字出来る様にする
-                If gstrPrinterNm.Trim() = "" Then
-                    '無処理
-                Else
-                    ' A non-blank printer name replaces the login printer; a blank one keeps the
-                    ' login printer.
-                    gstrIniプリンター = gstrPrinterNm
-                End If
+                    'プリンター名が無くてもログイン時のプリンター名で印字出来る様にする
+                    If gstrPrinterNm.Trim() = "" Then
+                        '無処理
+                    Else
+                        ' A non-blank printer name replaces the login printer; a blank one keeps the
+                        ' login printer.
+                        gstrIniプリンター = gstrPrinterNm
+                    End If
 
-                ' With no printer or "NON", this uses the same interactive print call as the
-                ' fallback for an uninstalled name.
-                If gstrIniプリンター = "" Or gstrIniプリンター = "NON" Then
-                    rpt.Run(False)
-                    rpt.Document.Print(True, True, False)
-                Else
-                    Dim strPrtName As String
-                    For Each strPrtName In Drawing.Printing.PrinterSettings.InstalledPrinters
-                        If strPrtName = gstrIniプリンター Then
-                            rpt.Document.Printer.PrinterName = gstrIniプリンター
-                            rpt.Run(False)
-                            rpt.Document.Print(False, False, False)
-                            mblnPrifn_flg = True
-                            Exit For
-                        End If
-                    Next
-                    ' No installed printer matched the configured name exactly, so fall back to
-                    ' the interactive print call.
-                    If mblnPrifn_flg = False Then
+                    ' With no printer or "NON", this uses the same interactive print call as the
+                    ' fallback for an uninstalled name.
+                    If gstrIniプリンター = "" Or gstrIniプリンター = "NON" Then
                         rpt.Run(False)
                         rpt.Document.Print(True, True, False)
+                    Else
+                        Dim strPrtName As String
+                        For Each strPrtName In Drawing.Printing.PrinterSettings.InstalledPrinters
+                            If strPrtName = gstrIniプリンター Then
+                                rpt.Document.Printer.PrinterName = gstrIniプリンター
+                                rpt.Run(False)
+                                rpt.Document.Print(False, False, False)
+                                mblnPrifn_flg = True
+                                Exit For
+                            End If
+                        Next
+                        ' No installed printer matched the configured name exactly, so fall back to
+                        ' the interactive print call.
+                        If mblnPrifn_flg = False Then
+                            rpt.Run(False)
+                            rpt.Document.Print(True, True, False)
+                        End If
                     End If
-                End If
-
-                ' The stream is closed only after printing, because an image loaded with
-                ' Image.FromStream needs its stream open for its whole lifetime.
-                fstr.Close()
+                Finally
+                    ' The stream is closed only after printing, because an image loaded with
+                    ' Image.FromStream needs its stream open for its whole lifetime.
+                    fstr.Close()
+                End Try
                 Me.Close()
 
                 gobjCommDB.psbログ出力( _
@@ -106,13 +108,15 @@ Public Class mFrmRptPrint
                     fstr = New FileStream("LOCALUSER\" _
                             & gobjCommDB.gstrUSER_ID + "\ScreenImage.bmp", FileMode.Open, FileAccess.Read)
                 End If
-                rpt.Picture.Image = System.Drawing.Image.FromStream(fstr)
-                Viewer1.Document = rpt.Document
-                ' The report has to run and produce pages before it can be exported.
-                rpt.Run()
-                PdfExport1.Export(rpt.Document, gobjCommDB.mstrCSV_Write_File_Name)
-
-                fstr.Close()
+                Try
+                    rpt.Picture.Image = System.Drawing.Image.FromStream(fstr)
+                    Viewer1.Document = rpt.Document
+                    ' The report has to run and produce pages before it can be exported.
+                    rpt.Run()
+                    PdfExport1.Export(rpt.Document, gobjCommDB.mstrCSV_Write_File_Name)
+                Finally
+                    fstr.Close()
+                End Try
                 Me.Close()
 
                 gobjCommDB.psbログ出力( _
@@ -140,10 +144,13 @@ Public Class mFrmRptPrint
                     gobjCommDB.gstrUSER_ID + "\ScreenImage.bmp", FileMode.Open, FileAccess.Read)
         End If
 
-        rpt.Picture.Image = System.Drawing.Image.FromStream(fstr)
-        Viewer1.Document = rpt.Document
-        rpt.Run()
-        fstr.Close()
+        Try
+            rpt.Picture.Image = System.Drawing.Image.FromStream(fstr)
+            Viewer1.Document = rpt.Document
+            rpt.Run()
+        Finally
+            fstr.Close()
+        End Try
 
     End Sub
 

@@ -78,14 +78,15 @@ Public Class InquiryTests
         Dim s As New Session
         Try
             s.On(Of mFrmプリント範囲)(Sub(f) Session.Query(f, "9001"))
-            s.Answer().Answer().Answer().Answer().Answer()
+            s.Answer().Answer().Answer()
             s.On(Of FrmMT0908_問合せ)(Sub(f) Session.Press(f, Keys.F1))
             s.On(Of mFrmプリント範囲)(Sub(f) Session.Press(f, Keys.F1))
             s.Run()
         Finally
             Session.Sql("ALTER TABLE urtzm_off RENAME TO urtzm")
         End Try
-        Assert.Equal({"エラーが発生しましたので、処理を中止してください。", "エラーが発生しました。条件を確認してください。"}, s.Messages.Skip(3))
+        ' The opening balance fails first: the slips are not fetched after it.
+        Assert.Equal({"エラーが発生しましたので、処理を中止してください。", "エラーが発生しました。条件を確認してください。"}, s.Messages.Skip(1))
         Assert.Contains("urtzm", s.Messages(0))
     End Sub
 
