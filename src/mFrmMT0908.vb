@@ -2251,8 +2251,6 @@ Public Class mFrmMT0908
         ' error is reported below.
         If mdecRec_Cnt <> 0 Then
 
-            mdecRec_Cnt = 1
-
             sub伝票明細取得()
 
         End If
