@@ -52,7 +52,7 @@ Public Class FrmMT0908_問合せ
     '*　引数　　：無し
     '*　備考　　：無し
     '******************************************************************************************
-    Private Sub FrmMT0908_カレンダー_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub FrmMT0908_問合せ_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
     End Sub
 
     '*****************************************************************************************
@@ -61,7 +61,7 @@ Public Class FrmMT0908_問合せ
     '*　引数　　：無し
     '*　備考　　：無し
     '******************************************************************************************
-    Private Sub FrmMT0908_カレンダー_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
+    Private Sub FrmMT0908_問合せ_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
 
         Call CntHP.mcntHP_Init()
         Call CntFP.mcntFP_Init()
@@ -70,27 +70,27 @@ Public Class FrmMT0908_問合せ
         CntHP.mcntHP_Disp()
 
         CntFP.mcntFPintF_FUNC(0) = True
-        CntFP.mcntFPintF_FUNC(1) = True
-        CntFP.mcntFPstrL_NAME(1) = "F1"
-        CntFP.mcntFPstrB_NAME(1) = "戻る"
-        CntFP.mcntFPcolBColor(1) = Color.LightCoral
-        CntFP.mcntFPcolFColor(1) = Color.Black
+        CntFP.mcntFPintF_FUNC(C_F終了) = True
+        CntFP.mcntFPstrL_NAME(C_F終了) = "F1"
+        CntFP.mcntFPstrB_NAME(C_F終了) = "戻る"
+        CntFP.mcntFPcolBColor(C_F終了) = Color.LightCoral
+        CntFP.mcntFPcolFColor(C_F終了) = Color.Black
 
-        CntFP.mcntFPintF_FUNC(5) = True
-        CntFP.mcntFPstrL_NAME(5) = "F5"
-        CntFP.mcntFPstrB_NAME(5) = "表示"
-        CntFP.mcntFPcolBColor(5) = gcolB表示
-        CntFP.mcntFPcolFColor(5) = gcolF表示
-        CntFP.mcntFPintF_FUNC(6) = True
-        CntFP.mcntFPstrL_NAME(6) = "F6"
-        CntFP.mcntFPstrB_NAME(6) = "即印字"
-        CntFP.mcntFPcolBColor(6) = gcolB即印字
-        CntFP.mcntFPcolFColor(6) = gcolF即印字
-        CntFP.mcntFPintF_FUNC(7) = True
-        CntFP.mcntFPstrL_NAME(7) = "F7"
-        CntFP.mcntFPstrB_NAME(7) = "ＰＤＦ"
-        CntFP.mcntFPcolBColor(7) = gcolBＰＤＦ
-        CntFP.mcntFPcolFColor(7) = gcolFＰＤＦ
+        CntFP.mcntFPintF_FUNC(C_F印刷) = True
+        CntFP.mcntFPstrL_NAME(C_F印刷) = "F5"
+        CntFP.mcntFPstrB_NAME(C_F印刷) = "表示"
+        CntFP.mcntFPcolBColor(C_F印刷) = gcolB表示
+        CntFP.mcntFPcolFColor(C_F印刷) = gcolF表示
+        CntFP.mcntFPintF_FUNC(C_F即印刷) = True
+        CntFP.mcntFPstrL_NAME(C_F即印刷) = "F6"
+        CntFP.mcntFPstrB_NAME(C_F即印刷) = "即印字"
+        CntFP.mcntFPcolBColor(C_F即印刷) = gcolB即印字
+        CntFP.mcntFPcolFColor(C_F即印刷) = gcolF即印字
+        CntFP.mcntFPintF_FUNC(C_FＰＤＦ) = True
+        CntFP.mcntFPstrL_NAME(C_FＰＤＦ) = "F7"
+        CntFP.mcntFPstrB_NAME(C_FＰＤＦ) = "ＰＤＦ"
+        CntFP.mcntFPcolBColor(C_FＰＤＦ) = gcolBＰＤＦ
+        CntFP.mcntFPcolFColor(C_FＰＤＦ) = gcolFＰＤＦ
 
         Dim intCnt As Integer
         ' Fkey keeps the enabled state of F1 to F24. Index 0 is never filled.
@@ -112,7 +112,7 @@ Public Class FrmMT0908_問合せ
     '*　備考　　：無し
     '******************************************************************************************
 
-    Private Sub FrmMT0908_カレンダー_KeyDown(
+    Private Sub FrmMT0908_問合せ_KeyDown(
                 ByVal sender As Object, _
                 ByVal e As System.Windows.Forms.KeyEventArgs _
                 ) Handles Me.KeyDown
@@ -143,13 +143,12 @@ Public Class FrmMT0908_問合せ
             Case Is = C_F即印刷
                 ' Printing is not done on this screen. The key number (6, 5 or 7) is raised to
                 ' whoever handles Frmプリント範囲_Out.
-                RaiseEvent Frmプリント範囲_Out(6)
+                RaiseEvent Frmプリント範囲_Out(C_F即印刷)
             Case Is = C_F印刷   '印刷
-                RaiseEvent Frmプリント範囲_Out(5)
+                RaiseEvent Frmプリント範囲_Out(C_F印刷)
             Case Is = C_FＰＤＦ   'ＰＤＦ
-                RaiseEvent Frmプリント範囲_Out(7)
+                RaiseEvent Frmプリント範囲_Out(C_FＰＤＦ)
         End Select
-        e = 0
     End Sub
 
     Private Sub sub処理開始()

@@ -45,10 +45,10 @@ Public Class FrmMT0908_設定
         CntFP.mcntFPcolBColor(F実行) = Color.WhiteSmoke
         CntFP.mcntFPcolFColor(F実行) = Color.DarkGreen
 
-        Dim mint As Integer
-        For mint = 1 To 24
+        Dim intCnt As Integer
+        For intCnt = 1 To 24
             ' Index 0 is not copied, so Fkey holds the enabled state of F1 to F24 only.
-            Fkey(mint) = CntFP.mcntFPintF_FUNC(mint)
+            Fkey(intCnt) = CntFP.mcntFPintF_FUNC(intCnt)
         Next
         'Ｆキー表示
         CntFP.cntsubFP_Disp(1)
