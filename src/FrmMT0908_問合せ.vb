@@ -1,3 +1,5 @@
+Imports MT0908.cntFkeyPanel.cntFkeyPanel
+
 ''' <summary>
 ''' Read-only ledger inquiry screen. It shows slips in a grid and opens slip details on request.
 ''' </summary>
@@ -97,7 +99,7 @@ Public Class FrmMT0908_問合せ
         For intCnt = 1 To 24
             Fkey(intCnt) = CntFP.mcntFPintF_FUNC(intCnt)
         Next
-        CntFP.cntsubFP_Disp(1)
+        CntFP.cntsubFP_Disp(C_Disp_Fkey)
 
         Call sub処理開始()
 

@@ -1,6 +1,7 @@
 Imports MT0908.ModMT0908_Main
 Imports cntHaedPanel86
 Imports cntFkeyPanel86
+Imports MT0908.cntFkeyPanel.cntFkeyPanel
 
 ''' <summary>
 ''' Settings screen that stays open only when the supervisor password is entered correctly.
@@ -51,7 +52,7 @@ Public Class FrmMT0908_設定
             Fkey(intCnt) = CntFP.mcntFPintF_FUNC(intCnt)
         Next
         'Ｆキー表示
-        CntFP.cntsubFP_Disp(1)
+        CntFP.cntsubFP_Disp(C_Disp_Fkey)
         '処理開始
         Call sub処理開始()
     End Sub

@@ -1,5 +1,6 @@
 Imports System.ComponentModel
 Imports System.Globalization
+Imports MT0908.cntFkeyPanel.cntFkeyPanel
 
 Namespace Frmプリント範囲
 
@@ -114,9 +115,6 @@ Namespace Frmプリント範囲
         Const C_F中止 As Integer = 3
         Const C_F実行 As Integer = 12
         Const C_F担当 As Integer = 13
-
-        Const C_Disp_Fkey As Integer = 1
-        Const C_Disp_Msg As Integer = 5
 
         Private mtxtAll() As NnsTextBox.NnsTextBox          '//全入力項目
         Private mtxtActive As NnsTextBox.NnsTextBox         '//入力中（離れるチェック前）の項目

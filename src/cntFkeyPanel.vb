@@ -26,9 +26,9 @@ Namespace cntFkeyPanel
 
 #Region "***** 内部定義　******"
 
-        Const C_Disp_Fkey As Integer = 1         'キー再表示
-        Const C_Disp_Msg As Integer = 5          'メッセージ再表示
-        Const C_Disp_Pbar As Integer = 6         '進捗バー再表示
+        Public Const C_Disp_Fkey As Integer = 1  'キー再表示
+        Public Const C_Disp_Msg As Integer = 5   'メッセージ再表示
+        Public Const C_Disp_Pbar As Integer = 6  '進捗バー再表示
 
         Private mbtnFkey(24) As FkeyButton
         Private mlblMsg As Label

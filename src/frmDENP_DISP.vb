@@ -1,3 +1,5 @@
+Imports MT0908.cntFkeyPanel.cntFkeyPanel
+
 Namespace frmDENP_DISP
 
     ''' <summary>
@@ -97,7 +99,7 @@ Namespace frmDENP_DISP
             CntFP.mcntFPstrB_NAME(C_F戻る) = "戻る"
             CntFP.mcntFPcolBColor(C_F戻る) = Color.LightCoral
             CntFP.mcntFPcolFColor(C_F戻る) = Color.Black
-            CntFP.cntsubFP_Disp(1)
+            CntFP.cntsubFP_Disp(C_Disp_Fkey)
 
             dgvMeisai.Focus()
 

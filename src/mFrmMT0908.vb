@@ -1,6 +1,7 @@
 Option Explicit On 
 
 Imports MT0908.ModMT0908_Main
+Imports MT0908.cntFkeyPanel.cntFkeyPanel
 
 Imports System.Xml                 'Xmlを扱うには必要
 Imports System.Xml.Serialization   'Xmlシリアル化に必要
@@ -483,13 +484,13 @@ Public Class mFrmMT0908
 
             Dim i As Integer
 
-            ' The enable flags for indices 1 to 24 (C_店舗 to C_クラスT) are copied into Fkey. The
-            ' lines after this override the keys this screen uses.
-            For i = C_店舗 To C_クラスT
+            ' The enable flags for indices 1 to 24 are copied into Fkey. The lines after this
+            ' override the keys this screen uses.
+            For i = 1 To 24
                 .Fkey(i) = .CntFP.mcntFPintF_FUNC(i)
             Next
 
-            .CntFP.cntsubFP_Disp(C_F終了)
+            .CntFP.cntsubFP_Disp(C_Disp_Fkey)
 
             .mblnChk_Cancel = False
 
@@ -836,11 +837,7 @@ Public Class mFrmMT0908
 #End Region
 
 #Region " 各項目設定値を変換する--Title　→　gudt項目Data Setting"
-    Private Sub sub帳票ヘッダー項目定義変換処理(ByVal strData() As String, ByVal intI As Integer)
-
-        Dim p As Integer
-
-        p = intI
+    Private Sub sub帳票ヘッダー項目定義変換処理(ByVal strData() As String, ByVal p As Integer)
 
         gudt帳票ヘッダー項目Data(p).mstrHeaderNm1 = strData(1)
         gudt帳票ヘッダー項目Data(p).mstrHeaderNm2 = strData(2)
@@ -859,32 +856,26 @@ Public Class mFrmMT0908
         gudt帳票ヘッダー項目Data(p).mstrHeaderNm15 = strData(15)
         gudt帳票ヘッダー項目Data(p).mstrHeaderNm16 = strData(16)
         gudt帳票ヘッダー項目Data(p).mstrHeaderNm17 = strData(17)
-        ' From here on the index comes from the item constants, whose values equal positions 18 to
-        ' 30. Changing one of those constants moves which field is read.
-        gudt帳票ヘッダー項目Data(p).mstrHeaderNm18 = strData(C_商品T)
-        gudt帳票ヘッダー項目Data(p).mstrHeaderNm19 = strData(C_得意先F)
-        gudt帳票ヘッダー項目Data(p).mstrHeaderNm20 = strData(C_得意先T)
-        gudt帳票ヘッダー項目Data(p).mstrHeaderNm21 = strData(C_担当者F)
-        gudt帳票ヘッダー項目Data(p).mstrHeaderNm22 = strData(C_担当者T)
-        gudt帳票ヘッダー項目Data(p).mstrHeaderNm23 = strData(C_クラスF)
-        gudt帳票ヘッダー項目Data(p).mstrHeaderNm24 = strData(C_クラスT)
-        gudt帳票ヘッダー項目Data(p).mstrHeaderNm25 = strData(C_委託F)
-        gudt帳票ヘッダー項目Data(p).mstrHeaderNm26 = strData(C_委託T)
-        gudt帳票ヘッダー項目Data(p).mstrHeaderNm27 = strData(C_レポートF)
-        gudt帳票ヘッダー項目Data(p).mstrHeaderNm28 = strData(C_レポートT)
-        gudt帳票ヘッダー項目Data(p).mstrHeaderNm29 = strData(C_レジF)
-        gudt帳票ヘッダー項目Data(p).mstrHeaderNm30 = strData(C_レジT)
+        gudt帳票ヘッダー項目Data(p).mstrHeaderNm18 = strData(18)
+        gudt帳票ヘッダー項目Data(p).mstrHeaderNm19 = strData(19)
+        gudt帳票ヘッダー項目Data(p).mstrHeaderNm20 = strData(20)
+        gudt帳票ヘッダー項目Data(p).mstrHeaderNm21 = strData(21)
+        gudt帳票ヘッダー項目Data(p).mstrHeaderNm22 = strData(22)
+        gudt帳票ヘッダー項目Data(p).mstrHeaderNm23 = strData(23)
+        gudt帳票ヘッダー項目Data(p).mstrHeaderNm24 = strData(24)
+        gudt帳票ヘッダー項目Data(p).mstrHeaderNm25 = strData(25)
+        gudt帳票ヘッダー項目Data(p).mstrHeaderNm26 = strData(26)
+        gudt帳票ヘッダー項目Data(p).mstrHeaderNm27 = strData(27)
+        gudt帳票ヘッダー項目Data(p).mstrHeaderNm28 = strData(28)
+        gudt帳票ヘッダー項目Data(p).mstrHeaderNm29 = strData(29)
+        gudt帳票ヘッダー項目Data(p).mstrHeaderNm30 = strData(30)
 
     End Sub
 
 #End Region
 
 #Region " 各項目設定値を変換する--チェックボックス  →　gudt項目Data Setting"
-    Private Sub subチェックボックス定義変換処理(ByVal strData() As String, ByVal intI As Integer)
-
-        Dim p As Integer
-
-        p = intI
+    Private Sub subチェックボックス定義変換処理(ByVal strData() As String, ByVal p As Integer)
 
         ' Flag text such as "1" converts to True, and "0" converts to False.
         gudtチェックボックス項目Data(p).mintFlag = strData(1)
@@ -928,11 +919,7 @@ Public Class mFrmMT0908
 #End Region
 
 #Region " 各項目設定値を変換する--ラジオボックス  →　gudt項目Data Setting"
-    Private Sub subラジオボックス定義変換処理(ByVal strData() As String, ByVal intI As Integer)
-
-        Dim p As Integer
-
-        p = intI
+    Private Sub subラジオボックス定義変換処理(ByVal strData() As String, ByVal p As Integer)
 
         gudtラジオボックス項目Data(p).mintFlag = strData(1)
         gudtラジオボックス項目Data(p).mstrGbxNm = strData(2)
@@ -979,11 +966,7 @@ Public Class mFrmMT0908
     ''' Values are converted from text on assignment. A non-numeric value in a numeric slot throws,
     ''' and index 0 is skipped because it holds the label.
     ''' </summary>
-    Private Sub sub各項目定義変換処理(ByVal strData() As String, ByVal intI As Integer)
-
-        Dim p As Integer
-
-        p = intI
+    Private Sub sub各項目定義変換処理(ByVal strData() As String, ByVal p As Integer)
 
         gudt項目Data(p).mstrName = strData(1)
         gudt項目Data(p).mintFlag = strData(2)
@@ -1040,13 +1023,13 @@ Public Class mFrmMT0908
         Dim intFileSTATUS As Integer
 
         With gobjCommDB
-            If .FncGET_MSG(C_委託T, C_委託T) Then
+            If .FncGET_MSG(26, 26) Then
                 gFrmプリント範囲.CntFP.mcntFPstrMsg = .mstrMsg_1
 
             End If
         End With
 
-        gFrmプリント範囲.CntFP.cntsubFP_Disp(C_F印刷)
+        gFrmプリント範囲.CntFP.cntsubFP_Disp(C_Disp_Msg)
 
         gobjCommDB.mstrCSV_Write_Title = (Replace(gHeaderTitle, "　", "") & "ＣＳＶ書出し")
 
@@ -1067,7 +1050,7 @@ Public Class mFrmMT0908
         intFileSTATUS = gobjCommDB.mintCSV_Write_Status
 
         ' Status 0 means a file was chosen. Statuses 1 and 2 are other outcomes, each with its own
-        ' message. The message numbers reuse the values of the item constants.
+        ' message.
         If intFileSTATUS = 0 Then
 
             If fncCSV_Write_Head() = True Then
@@ -1075,13 +1058,13 @@ Public Class mFrmMT0908
                 If fncCSV_Write_Item() = True Then
 
                     With gobjCommDB
-                        If .FncGET_MSG(C_レポートF, C_レポートF) Then
+                        If .FncGET_MSG(27, 27) Then
                             gFrmプリント範囲.CntFP.mcntFPstrMsg = .mstrMsg_1
 
                         End If
                     End With
 
-                    gFrmプリント範囲.CntFP.cntsubFP_Disp(C_F印刷)
+                    gFrmプリント範囲.CntFP.cntsubFP_Disp(C_Disp_Msg)
                     gstrIniCSV_WRITE_PATHLast = gobjCommDB.mstrCSV_Write_Path
 
                 End If
@@ -1092,35 +1075,35 @@ Public Class mFrmMT0908
         ElseIf intFileSTATUS = 1 Then
 
             With gobjCommDB
-                If .FncGET_MSG(C_担当者F, C_担当者F) Then
+                If .FncGET_MSG(21, 21) Then
                     gFrmプリント範囲.CntFP.mcntFPstrMsg = .mstrMsg_1
 
                 End If
             End With
 
-            gFrmプリント範囲.CntFP.cntsubFP_Disp(C_F印刷)
+            gFrmプリント範囲.CntFP.cntsubFP_Disp(C_Disp_Msg)
 
         ElseIf intFileSTATUS = 2 Then
 
             With gobjCommDB
-                If .FncGET_MSG(C_担当者T, C_担当者T) Then
+                If .FncGET_MSG(22, 22) Then
                     gFrmプリント範囲.CntFP.mcntFPstrMsg = .mstrMsg_1
 
                 End If
             End With
 
-            gFrmプリント範囲.CntFP.cntsubFP_Disp(C_F印刷)
+            gFrmプリント範囲.CntFP.cntsubFP_Disp(C_Disp_Msg)
 
         Else
 
             With gobjCommDB
-                If .FncGET_MSG(C_得意先T, C_得意先T) Then
+                If .FncGET_MSG(20, 20) Then
                     gFrmプリント範囲.CntFP.mcntFPstrMsg = .mstrMsg_1
 
                 End If
             End With
 
-            gFrmプリント範囲.CntFP.cntsubFP_Disp(C_F印刷)
+            gFrmプリント範囲.CntFP.cntsubFP_Disp(C_Disp_Msg)
 
 
         End If
@@ -1147,7 +1130,7 @@ Public Class mFrmMT0908
             End If
         Else
             With gobjCommDB
-                If .FncGET_MSG(C_得意先T, C_得意先T) Then
+                If .FncGET_MSG(20, 20) Then
                     MsgBox(.mstrMsg_1)
                 End If
             End With
@@ -1174,7 +1157,7 @@ Public Class mFrmMT0908
         Else
 
             With gobjCommDB
-                If .FncGET_MSG(C_得意先T, C_得意先T) Then
+                If .FncGET_MSG(20, 20) Then
                     MsgBox(.mstrMsg_1)
                 End If
             End With
@@ -1300,7 +1283,7 @@ Public Class mFrmMT0908
 
         ' For GKUBN 30 the detail kind GDKUBN becomes both key and label, so register kinds 30 to
         ' 39 reach the name lookup in Fnc区分名称. Any other GKUBN is used as it is.
-        If CInt(DRow("GKUBN")) = C_レジT Then
+        If CInt(DRow("GKUBN")) = 30 Then
             gItemData.intKubn = CInt(DRow("GDKUBN"))               '区分
         Else
             gItemData.intKubn = CInt(DRow("GKUBN"))             '区分
@@ -1432,7 +1415,7 @@ Public Class mFrmMT0908
 
             ' Kinds 30 to 39 are named from the name master, with main code 2 and the kind as sub
             ' code. Any other kind gets an empty label.
-            Case C_レジT To 39 '30～39
+            Case 30 To 39
                 With gobjSname
                     .mintKaisya = gintIni会社
                     .mintMain = 2
@@ -1509,9 +1492,9 @@ Public Class mFrmMT0908
 
             ' The progress bar and message are cleared before every key action.
             .CntFP.mcntFPintPbar(1) = 0
-            .CntFP.cntsubFP_Disp(C_F即印刷)
+            .CntFP.cntsubFP_Disp(C_Disp_Pbar)
             .CntFP.mcntFPstrMsg = ""
-            .CntFP.cntsubFP_Disp(C_F印刷)
+            .CntFP.cntsubFP_Disp(C_Disp_Msg)
 
             Select Case e
                 Case C_F設定
@@ -1519,7 +1502,7 @@ Public Class mFrmMT0908
                     FrmPrintSetting.ShowDialog()
                     FrmPrintSetting = Nothing
 
-                    .CntFP.cntsubFP_Disp(C_F終了)
+                    .CntFP.cntsubFP_Disp(C_Disp_Fkey)
 
                 Case C_F終了
                     ' mbln終了 is set only here.
@@ -1540,12 +1523,12 @@ Public Class mFrmMT0908
 
                 Case C_F即印刷
                     With gobjCommDB
-                        If .FncGET_MSG(C_クラスT, C_クラスT) = True Then
+                        If .FncGET_MSG(24, 24) = True Then
                             Frm問合せ.CntFP.mcntFPstrMsg = .mstrMsg_1
                         End If
                     End With
 
-                    Frm問合せ.CntFP.cntsubFP_Disp(C_F印刷)
+                    Frm問合せ.CntFP.cntsubFP_Disp(C_Disp_Msg)
                     Frm問合せ.CntFP.Refresh()
                     subScreenImage_Get()
                     gintPrintType = 2
@@ -1554,12 +1537,12 @@ Public Class mFrmMT0908
 
 
                     With gobjCommDB
-                        If .FncGET_MSG(C_委託F, C_委託F) = True Then
+                        If .FncGET_MSG(25, 25) = True Then
                             Frm問合せ.CntFP.mcntFPstrMsg = .mstrMsg_1
                         End If
                     End With
 
-                    Frm問合せ.CntFP.cntsubFP_Disp(C_F印刷)
+                    Frm問合せ.CntFP.cntsubFP_Disp(C_Disp_Msg)
                     Frm問合せ.CntFP.Refresh()
 
                 Case C_FＰＤＦ
@@ -1586,7 +1569,7 @@ Public Class mFrmMT0908
                         sub問合せ実行処理()
                         sub問合せ実行()
 
-                        .CntFP.cntsubFP_Disp(C_F終了)
+                        .CntFP.cntsubFP_Disp(C_Disp_Fkey)
 
                     End If
 
@@ -1625,7 +1608,7 @@ Public Class mFrmMT0908
                 Case C_得意先F
                     With gFrmプリント範囲
                         .CntFP.mcntFPstrMsg = ""
-                        .CntFP.cntsubFP_Disp(C_F印刷)
+                        .CntFP.cntsubFP_Disp(C_Disp_Msg)
 
                         Dim intPos As Integer
 
@@ -1635,7 +1618,7 @@ Public Class mFrmMT0908
                             If gobjCommDB.FncGET_MSG(122, 86) = True Then
                                 .CntFP.mcntFPstrMsg = gobjCommDB.mstrMsg_1 & " " & gobjCommDB.mstrMsg_2
                             End If
-                            .CntFP.cntsubFP_Disp(C_F印刷)
+                            .CntFP.cntsubFP_Disp(C_Disp_Msg)
                             ' Setting mblnChk_Cancel and returning focus keeps the cursor on the
                             ' customer field until a valid code is entered.
                             .mblnChk_Cancel = True
@@ -1656,7 +1639,7 @@ Public Class mFrmMT0908
                                     If gobjCommDB.FncGET_MSG(122, 71) = True Then
                                         .CntFP.mcntFPstrMsg = gobjCommDB.mstrMsg_1 & " " & gobjCommDB.mstrMsg_2
                                     End If
-                                    .CntFP.cntsubFP_Disp(C_F印刷)
+                                    .CntFP.cntsubFP_Disp(C_Disp_Msg)
                                     .mblnChk_Cancel = True
                                     .txt得意先From.Focus()
                                     Exit Select
@@ -1793,7 +1776,7 @@ Public Class mFrmMT0908
                         gFrmプリント範囲.CntFP.mcntFPstrMsg = Work.TrimEnd & .mstrMsg_1
                     End If
                 End With
-                .CntFP.cntsubFP_Disp(C_F印刷)
+                .CntFP.cntsubFP_Disp(C_Disp_Msg)
 
                 Return False
 
@@ -1825,7 +1808,7 @@ Public Class mFrmMT0908
                     End With
 
 
-                    .CntFP.cntsubFP_Disp(C_F印刷)
+                    .CntFP.cntsubFP_Disp(C_Disp_Msg)
 
                     Return False
 
@@ -1840,7 +1823,7 @@ Public Class mFrmMT0908
                         End If
                     End With
 
-                    .CntFP.cntsubFP_Disp(C_F印刷)
+                    .CntFP.cntsubFP_Disp(C_Disp_Msg)
 
                     Return False
 
@@ -1853,7 +1836,7 @@ Public Class mFrmMT0908
                             End If
                         End With
 
-                        .CntFP.cntsubFP_Disp(C_F印刷)
+                        .CntFP.cntsubFP_Disp(C_Disp_Msg)
                         Return False
                     End If
                 End If
@@ -2163,42 +2146,42 @@ Public Class mFrmMT0908
         If intFileSTATUS = 0 Then
 
             With gobjCommDB
-                If .FncGET_MSG(C_レジF, C_レジF) Then
+                If .FncGET_MSG(29, 29) Then
                     gFrmプリント範囲.CntFP.mcntFPstrMsg = .mstrMsg_1
                 End If
             End With
 
-            gFrmプリント範囲.CntFP.cntsubFP_Disp(C_F印刷)
+            gFrmプリント範囲.CntFP.cntsubFP_Disp(C_Disp_Msg)
 
         ElseIf intFileSTATUS = 1 Then
 
             With gobjCommDB
-                If .FncGET_MSG(C_担当者F, C_担当者F) Then
+                If .FncGET_MSG(21, 21) Then
                     gFrmプリント範囲.CntFP.mcntFPstrMsg = .mstrMsg_1
                 End If
             End With
 
-            gFrmプリント範囲.CntFP.cntsubFP_Disp(C_F印刷)
+            gFrmプリント範囲.CntFP.cntsubFP_Disp(C_Disp_Msg)
 
         ElseIf intFileSTATUS = 2 Then
 
             With gobjCommDB
-                If .FncGET_MSG(C_クラスF, C_クラスF) Then
+                If .FncGET_MSG(23, 23) Then
                     gFrmプリント範囲.CntFP.mcntFPstrMsg = .mstrMsg_1
                 End If
             End With
 
-            gFrmプリント範囲.CntFP.cntsubFP_Disp(C_F印刷)
+            gFrmプリント範囲.CntFP.cntsubFP_Disp(C_Disp_Msg)
 
         Else
 
             With gobjCommDB
-                If .FncGET_MSG(C_得意先T, C_得意先T) Then
+                If .FncGET_MSG(20, 20) Then
                     gFrmプリント範囲.CntFP.mcntFPstrMsg = .mstrMsg_1
                 End If
             End With
 
-            gFrmプリント範囲.CntFP.cntsubFP_Disp(C_F印刷)
+            gFrmプリント範囲.CntFP.cntsubFP_Disp(C_Disp_Msg)
 
         End If
 
@@ -2229,7 +2212,7 @@ Public Class mFrmMT0908
             ' step.
             .CntFP.mcntFPintPbar(0) = 3
             .CntFP.mcntFPintPbar(1) = mintStepCo
-            .CntFP.cntsubFP_Disp(C_F即印刷)
+            .CntFP.cntsubFP_Disp(C_Disp_Pbar)
 
             With gobjCommDB
                 If .FncGET_MSG(37, 37) Then
@@ -2237,7 +2220,7 @@ Public Class mFrmMT0908
                 End If
             End With
 
-            gFrmプリント範囲.CntFP.cntsubFP_Disp(C_F印刷)
+            gFrmプリント範囲.CntFP.cntsubFP_Disp(C_Disp_Msg)
 
         End With
 
@@ -2276,9 +2259,9 @@ Public Class mFrmMT0908
         With gFrmプリント範囲
 
             .CntFP.mcntFPintPbar(1) = 0
-            .CntFP.cntsubFP_Disp(C_F即印刷)
+            .CntFP.cntsubFP_Disp(C_Disp_Pbar)
             .CntFP.mcntFPstrMsg = ""
-            .CntFP.cntsubFP_Disp(C_F印刷)
+            .CntFP.cntsubFP_Disp(C_Disp_Msg)
 
             ' A value of 0 is set only by subErr_Syori. Focus then returns to the first editable
             ' condition field.
@@ -2298,7 +2281,7 @@ Public Class mFrmMT0908
                 End If
 
                 .CntFP.mcntFPintPbar(1) = 0
-                .CntFP.cntsubFP_Disp(C_F即印刷)
+                .CntFP.cntsubFP_Disp(C_Disp_Pbar)
 
             End If
 
@@ -2372,7 +2355,7 @@ Public Class mFrmMT0908
             .gPara取得(11).intTotal41 = 1
             .gPara取得(12).blnGetFlag = True
             .gPara取得(12).intTotal41 = 1
-            .gPara取得(C_RBN2_1).blnGetFlag = True
+            .gPara取得(41).blnGetFlag = True
 
             .gPara明細(1).blnGetFlag = True
 
@@ -2505,9 +2488,9 @@ Public Class mFrmMT0908
         With gFrmプリント範囲
 
             .CntFP.mcntFPintPbar(1) = 0
-            .CntFP.cntsubFP_Disp(C_F即印刷)
+            .CntFP.cntsubFP_Disp(C_Disp_Pbar)
             .CntFP.mcntFPstrMsg = ""
-            .CntFP.cntsubFP_Disp(C_F印刷)
+            .CntFP.cntsubFP_Disp(C_Disp_Msg)
 
         End With
 
