@@ -32,7 +32,7 @@ Module ModMT0908_Main
     Public gintIni処理店舗 As Integer   '//0=常に選択画面  1=自動取得  2=自動取得で一般ユーザは固定
     Public gstrIniプリンター As String                         '//プリンター名
     Public gintIni週開始曜日 As Integer
-    Public gstrName As String = "<ORACLE_PASSWORD>"          '//オラクルパスワード
+    Public gstrオラクルPassWord As String = "<ORACLE_PASSWORD>"          '//オラクルパスワード
     Public gstrAPL_PATH As String                            'アプリケーションパス
     Public gintSTART_Date As Integer           '//開始処理日付
     Public gintSTART_Time As Integer           '//開始処理時刻

@@ -121,7 +121,7 @@ Namespace clsCommDB
 
             Try
                 mcnnMate = New OracleClient.OracleConnection
-                mcnnMate.ConnectionString = "User Id=" & Xml初期設定.Xmlオラクル & ";Password=" & gstrName & ";Data Source=" & C_TNS
+                mcnnMate.ConnectionString = "User Id=" & Xml初期設定.Xmlオラクル & ";Password=" & gstrオラクルPassWord & ";Data Source=" & C_TNS
                 mcnnMate.Open()
                 Return True
 

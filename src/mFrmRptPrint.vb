@@ -12,7 +12,7 @@ Imports MT0908.ModMT0908_Main
 Public Class mFrmRptPrint
     Private Const mstrPGMID As String = "mFrmRptPrint"
 
-    Private Sub mFrmRptPrint_get_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub mFrmRptPrint_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
 
         Dim mblnPrifn_flg As Boolean
         Dim fstr As FileStream
@@ -154,25 +154,23 @@ Public Class mFrmRptPrint
 
     End Sub
 
-    Private Sub rptmFrmRptPrint_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
+    Private Sub mFrmRptPrint_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
 
 
         With Me
-            With Me
-                .StartPosition = FormStartPosition.CenterScreen
+            .StartPosition = FormStartPosition.CenterScreen
 
-                '最大化、最小化のボタンを消す
-                .MaximizeBox = False
-                .MinimizeBox = False
-                .FormBorderStyle = FormBorderStyle.Fixed3D
-                .BringToFront()
+            '最大化、最小化のボタンを消す
+            .MaximizeBox = False
+            .MinimizeBox = False
+            .FormBorderStyle = FormBorderStyle.Fixed3D
+            .BringToFront()
 
-                'プレビューの拡大率を設定する
-                .Viewer1.ReportViewer.Zoom = 0.83F
-                'ツールバーの余計なボタンを消す
-                .Viewer1.Toolbar.Tools.RemoveAt(4)
-                .Viewer1.Toolbar.Tools.RemoveAt(2)
-            End With
+            'プレビューの拡大率を設定する
+            .Viewer1.ReportViewer.Zoom = 0.83F
+            'ツールバーの余計なボタンを消す
+            .Viewer1.Toolbar.Tools.RemoveAt(4)
+            .Viewer1.Toolbar.Tools.RemoveAt(2)
 
             Dim ButtonPrint As New DataDynamics.ActiveReports.Toolbar.Button
             With ButtonPrint
@@ -206,7 +204,7 @@ Public Class mFrmRptPrint
         End If
     End Sub
 
-    Private Sub virPrtViewer_ToolClick(ByVal sender As Object, ByVal e As DataDynamics.ActiveReports.Toolbar.ToolClickEventArgs) Handles Viewer1.ToolClick
+    Private Sub Viewer1_ToolClick(ByVal sender As Object, ByVal e As DataDynamics.ActiveReports.Toolbar.ToolClickEventArgs) Handles Viewer1.ToolClick
 
         If e.Tool.Id = 333 Then
             Call subPRINT_Go()

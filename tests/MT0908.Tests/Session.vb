@@ -193,7 +193,7 @@ Friend Class Session
     ''' <summary>Runs SQL on the program's database through its own connection class.</summary>
     Public Shared Sub Sql(ByVal text As String)
         Using cnn As New OracleClient.OracleConnection
-            cnn.ConnectionString = "User Id=mate;Password=" & gstrName & ";Data Source=MATE"
+            cnn.ConnectionString = "User Id=mate;Password=" & gstrオラクルPassWord & ";Data Source=MATE"
             cnn.Open()
             Using cmd As DbCommand = cnn.CreateCommand()
                 cmd.CommandText = text
