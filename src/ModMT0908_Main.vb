@@ -10,7 +10,7 @@ Module ModMT0908_Main
     Public gintIni端末 As Integer                            '//端末CD
     Public gstrIni端末名称 As String                         '//端末名称
     Public glngIni担当者 As Long                             '//担当者No
-    Public gintInt複数起動 As Integer                        '//複数起動するか否か
+    Public gintIni複数起動 As Integer                        '//複数起動するか否か
     Public gstrIniオラクル As String                         '//オラクルユーザー
     Public gstrIniCSV_READ_PATH As String                    '//CSVﾌｧｲﾙ読み込みパス
     Public gstrIniCSV_READ_PATHLast As String                '//CSVﾌｧｲﾙ読み込みパス(最後)

@@ -302,7 +302,7 @@ Public Class mFrmMT0908
         gintIni端末 = gobjCommDB.Xml初期設定.Xml端末
         gstrIni端末名称 = gobjCommDB.Xml初期設定.Xml端末名称
         glngIni担当者 = gobjCommDB.Xml初期設定.Xml担当者
-        gintInt複数起動 = gobjCommDB.Xml初期設定.Xml複数起動
+        gintIni複数起動 = gobjCommDB.Xml初期設定.Xml複数起動
         gstrIniオラクル = gobjCommDB.Xml初期設定.Xmlオラクル
 
         gstrIniCSV_READ_PATH = gobjCommDB.Xml初期設定.XmlCSV_READ_PATH
@@ -374,7 +374,7 @@ Public Class mFrmMT0908
     ''' This form only hosts the range form. The range form runs modally, and when it returns this
     ''' form closes.
     ''' </summary>
-    Private Sub FrmMT0908_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
+    Private Sub mFrmMT0908_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
 
         With gFrmプリント範囲
 
