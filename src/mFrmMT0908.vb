@@ -1550,7 +1550,7 @@ Public Class mFrmMT0908
                     subScreenImage_Get()
 
                     Dim ret As Integer
-                    ret = subPDFFile_Out()           ''3/4保留
+                    ret = fncPDFFile_Out()           ''3/4保留
                     ' The print form opens only when a PDF file was chosen, which is status 0.
                     If ret = 0 Then
                         gintPrintType = 3
@@ -2123,7 +2123,7 @@ Public Class mFrmMT0908
 
 #Region " ＰＤＦファイル処理 "
 
-    Private Function subPDFFile_Out() As Integer
+    Private Function fncPDFFile_Out() As Integer
         '------------------------------------------------------------------------------------------------------
         '   機能：プレビュー画面表示処理
         '   備考：ＰＤＦファイル処理-------開発中、印刷可
